@@ -136,7 +136,7 @@ Partial Public Class frmPrincipal
         'Disparando o evento click, exibimos o frmAluno.
         'Nesse caso, pegando as informações de um aluno novo
         Dim dsAluno As DataSet
-        dsAluno = EscolaDados.EscolaDados.DataModule.GetNewAluno()
+        dsAluno = EscolaDados.EscolaDados.DataModule.GetNovoAluno()
 
         'Mostrando este NOVO aluno
         Dim alu As New frmAluno

@@ -1,0 +1,5 @@
+create table pupils (
+  id integer primary key autoincrement,
+  firstname text,
+  lastname text
+);
