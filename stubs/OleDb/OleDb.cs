@@ -2,6 +2,7 @@
 // modules call, handed on to SQLite through Mono.Data.Sqlite. The Data Source of the connection
 // string is a SQLite file; a file that does not exist yet is made from the schema of the same name
 // with the extension .sql beside it.
+using System.Data.Common;
 using System.IO;
 using Mono.Data.Sqlite;
 
@@ -13,13 +14,8 @@ namespace System.Data.OleDb
 
 		public OleDbConnection(string connectionString)
 		{
-			string dataSource = null;
-			foreach (string part in connectionString.Split(';'))
-			{
-				string[] pair = part.Split(new[] { '=' }, 2);
-				if (pair.Length == 2 && pair[0].Trim().Equals("Data Source", StringComparison.OrdinalIgnoreCase))
-					dataSource = pair[1].Trim().Replace('\\', Path.DirectorySeparatorChar);
-			}
+			DbConnectionStringBuilder builder = new DbConnectionStringBuilder { ConnectionString = connectionString };
+			string dataSource = ((string)builder["Data Source"]).Replace('\\', Path.DirectorySeparatorChar);
 			string schema = File.Exists(dataSource) ? null : File.ReadAllText(Path.ChangeExtension(dataSource, ".sql"));
 			Inner = new SqliteConnection("Data Source=" + dataSource);
 			if (schema != null)
