@@ -93,6 +93,9 @@ Partial Public Class frmPrincipal
 
         ' Get a reference to the next currency manager.
         cmBindingContext = BindingContext(dsAlunos, "alunos")
+        If cmBindingContext.Count = 0 Then
+            Exit Sub
+        End If
         dvrDataRowView = cmBindingContext.Current
 
         'This is where I'll extract the info from dvrDataRowView, and do the meat of this routine
@@ -160,6 +163,9 @@ Partial Public Class frmPrincipal
 
         ' Get a reference to the next currency manger.
         cmBindingContext = BindingContext(dsAlunos, "alunos")
+        If cmBindingContext.Count = 0 Then
+            Exit Sub
+        End If
         dvrDataRowView = CType(cmBindingContext.Current, DataRowView)
 
         drDataRow = dvrDataRowView.Row
@@ -173,7 +179,13 @@ Partial Public Class frmPrincipal
             ' deletion can be written to the data store.
             drDataRow.Delete()
             Dim ds As DataSet = dsAlunos.GetChanges
-            EscolaDados.EscolaDados.DataModule.SalvaAlunos(dsAlunos)
+            Try
+                EscolaDados.EscolaDados.DataModule.SalvaAlunos(dsAlunos)
+            Catch ex As Exception
+                ' The deletion was not stored, so the row comes back in the grid.
+                dsAlunos.RejectChanges()
+                MsgBox("Erro ao salvar dados na tabela. " & vbCrLf & ex.Message, MsgBoxStyle.Information, "Erro ao salvar dados")
+            End Try
         Else
             ' Cancel discards every pending change in the whole dataset, not only this row.
             dsAlunos.RejectChanges()

@@ -5,11 +5,7 @@ Public Class FormsTests
 
     Public Sub New()
         principal.Show()
-        ' OnLoad built the data module on the exe's folder; the newest one, on a folder of this test's own, replaces it.
-        Dim pasta As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(pasta)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Escola.sql"), Path.Combine(pasta, "Escola.sql"))
-        Dim modulo As New EscolaDados.EscolaDados(pasta)
+        Dim modulo As EscolaDados.EscolaDados = ModuloVazio()
         For Each nome As String() In {New String() {"Ana", "Borges"}, New String() {"Zeca", "Alves"}}
             Dim ds As DataSet = modulo.GetNovoAluno()
             ds.Tables("alunos").Rows(0)("Nome") = nome(0)
@@ -23,6 +19,14 @@ Public Class FormsTests
             f.Dispose()
         Next
     End Sub
+
+    ' OnLoad built the data module on the exe's folder; the newest one, on an empty folder of this test's own, replaces it.
+    Private Function ModuloVazio() As EscolaDados.EscolaDados
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(pasta)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Escola.sql"), Path.Combine(pasta, "Escola.sql"))
+        Return New EscolaDados.EscolaDados(pasta)
+    End Function
 
     Private Function Botao(ByVal nome As String) As Button
         Return CType(principal.Controls(nome), Button)
@@ -65,5 +69,16 @@ Public Class FormsTests
         For Each campo As String In {"txtNome", "txtSobrenome", "txtEndereco", "txtComplemento", "txtCidade", "txtCep", "txtPais", "txtNotas"}
             Assert.Equal("", AlunoAberto().Controls(campo).Text)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ExibeDetalhesAndDeletarDoNothingOnAnEmptyList()
+        ModuloVazio()
+        Botao("btnLoad").PerformClick()
+
+        Botao("btnExibeDetalhes").PerformClick()
+        Botao("btnDeletar").PerformClick()
+
+        Assert.Empty(Application.OpenForms.OfType(Of frmAluno)())
     End Sub
 End Class
