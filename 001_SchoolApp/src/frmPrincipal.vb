@@ -182,7 +182,7 @@ Partial Public Class frmPrincipal
             Try
                 EscolaDados.EscolaDados.DataModule.SalvaAlunos(dsAlunos)
             Catch ex As Exception
-                ' The deletion was not stored, so the row comes back in the grid.
+                ' The deletion was not stored, so the row is restored in dsAlunos.
                 dsAlunos.RejectChanges()
                 MsgBox("Erro ao salvar dados na tabela. " & vbCrLf & ex.Message, MsgBoxStyle.Information, "Erro ao salvar dados")
             End Try
