@@ -11,8 +11,7 @@ namespace EscolaDados {
         /// The database file is always Escola.mdb inside the folder given to the constructor.
         /// </summary>
         private System.Data.OleDb.OleDbConnection GetConnection() {
-            return new System.Data.OleDb.OleDbConnection(("Provider=Microsoft.Jet.OLEDB.4.0;Data " +
-                        ("Source=" + mCaminhoDados + "\\Escola.mdb")));
+            return new System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + mCaminhoDados + "\\Escola.mdb");
         }
         public System.Data.DataSet GetAlunos() {
             return this.GetAlunos("ID");
@@ -25,7 +24,7 @@ namespace EscolaDados {
                 // identifier, never as extra SQL. Example: "Nome" becomes "[Nome]" and "a]b"
                 // becomes "[a]]b]". A null column gives "[]", which the database rejects.
                 string campoSeguro = "[" + (campoOrdem ?? string.Empty).Replace("]", "]]") + "]";
-                string strSQL = ("select Nome,Sobrenome,id from alunos order by " + campoSeguro);
+                string strSQL = "select Nome,Sobrenome,id from alunos order by " + campoSeguro;
                 System.Data.OleDb.OleDbDataAdapter da = new System.Data.OleDb.OleDbDataAdapter(strSQL, cn);
                 try {
                     da.Fill(ds, "alunos");
@@ -43,7 +42,7 @@ namespace EscolaDados {
         public System.Data.DataSet GetAluno(int id) {
             System.Data.OleDb.OleDbConnection cn = this.GetConnection();
             try {
-                string strSQL = ("Select * from alunos where id = " + id.ToString());
+                string strSQL = "Select * from alunos where id = " + id.ToString();
                 System.Data.OleDb.OleDbDataAdapter da = new System.Data.OleDb.OleDbDataAdapter(strSQL, cn);
                 System.Data.DataSet ds = new System.Data.DataSet();
                 try {
