@@ -41,11 +41,11 @@ namespace SchoolData
 			{
 				sortfield = "lastname";
 			}
-			using (OleDbConnection cnsn = GetConnection())
+			using (OleDbConnection connection = GetConnection())
 			{
 				DataSet result = new DataSet();
 				string sql = "select firstname,lastname,id from pupils order by " + sortfield;
-				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, cnsn))
+				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, connection))
 				{
 					adapter.Fill(result, "pupils");
 				}
@@ -55,11 +55,11 @@ namespace SchoolData
 
 		public DataSet GetPupil(int id)
 		{
-			using (OleDbConnection cnsn = GetConnection())
+			using (OleDbConnection connection = GetConnection())
 			{
 				// The id is an int, so its text can only be digits and a sign.
 				string sql = "Select * from pupils where id = " + id.ToString();
-				OleDbDataAdapter adapter = new OleDbDataAdapter(sql, cnsn);
+				OleDbDataAdapter adapter = new OleDbDataAdapter(sql, connection);
 				DataSet result = new DataSet();
 				using (adapter)
 				{
@@ -71,12 +71,12 @@ namespace SchoolData
 
 		public DataSet GetNewPupil()
 		{
-			using (OleDbConnection cnsn = GetConnection())
+			using (OleDbConnection connection = GetConnection())
 			{
 				// The query returns no rows but fills the schema, so NewRow gets the table's
 				// columns.
 				string sql = "Select * from pupils where id = -1";
-				OleDbDataAdapter adapter = new OleDbDataAdapter(sql, cnsn);
+				OleDbDataAdapter adapter = new OleDbDataAdapter(sql, connection);
 				DataSet result = new DataSet();
 				using (adapter)
 				{
@@ -90,10 +90,10 @@ namespace SchoolData
 
 		public void SavePupils(DataSet ds)
 		{
-			using (OleDbConnection cnsn = GetConnection())
+			using (OleDbConnection connection = GetConnection())
 			{
 				string sql = "select firstname,lastname,id from pupils";
-				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, cnsn))
+				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, connection))
 				{
 					// The builder attaches to the adapter and derives insert, update and delete
 					// commands from this select, which needs the key column id.
@@ -110,10 +110,10 @@ namespace SchoolData
 
 		public void SavePupil(DataSet ds)
 		{
-			using (OleDbConnection cnsn = GetConnection())
+			using (OleDbConnection connection = GetConnection())
 			{
 				string sql = "Select * from pupils";
-				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, cnsn))
+				using (OleDbDataAdapter adapter = new OleDbDataAdapter(sql, connection))
 				{
 					OleDbCommandBuilder cmb = new OleDbCommandBuilder(adapter);
 					if (ds.HasChanges())
