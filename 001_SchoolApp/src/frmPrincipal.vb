@@ -178,7 +178,6 @@ Partial Public Class frmPrincipal
             ' The row is only marked as deleted, and the full dataset goes to SalvaAlunos so the
             ' deletion can be written to the data store.
             drDataRow.Delete()
-            Dim ds As DataSet = dsAlunos.GetChanges
             Try
                 EscolaDados.EscolaDados.DataModule.SalvaAlunos(dsAlunos)
             Catch ex As Exception
